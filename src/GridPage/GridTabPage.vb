@@ -161,7 +161,7 @@ Public Class GridTabPage
     Private Sub ContextShown() Handles contmenu.Opening
         ' The list is rebuilt on every opening, so it matches the current tabs without duplicates.
         MoveToolStripMenuItem.DropDownItems.Clear()
-        For Each tab In AcctManager.TabControl1.TabPages
+        For Each tab As TabPage In AcctManager.TabControl1.TabPages
             ' The current page is left out by comparing Text, but items are named by tab Name.
             ' MoveItem looks tabs up by that Name, so Rename keeps Text and Name equal.
             If tab.text <> Me.Text Then
