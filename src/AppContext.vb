@@ -55,6 +55,8 @@ Public NotInheritable Class AppContext
                 End If
             Next
             LaunchApp.LaunchFl(acc, path, GAO)
+            ' LaunchFl returns only when the account was not found: no window is open, so end here.
+            Environment.Exit(0)
         End If
     End Sub
 

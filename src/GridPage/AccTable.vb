@@ -13,6 +13,9 @@ Public NotInheritable Class AccTable
         _filename = name & ".accdb"
 		If IO.File.Exists(_filename) Then
             _acctList.ReadXml(_filename)
+		Else
+			' A new group gets its file at once.
+			Me.Row_Changed()
         End If
 
 		AddHandler _acctList.RowChanged, AddressOf Row_Changed

@@ -35,6 +35,26 @@ Public Class MyGrid
         Dispose()
     End Sub
 
+    ''' <summary>
+    ''' Mono's DataGridView removes a bound row from the grid alone, so Rows.Remove deletes the
+    ''' row's account from the table here, and the grid follows the table.
+    ''' </summary>
+    Protected Overrides Function CreateRowsInstance() As DataGridViewRowCollection
+        Return New BoundRows(Me)
+    End Function
+
+    Private Class BoundRows
+        Inherits DataGridViewRowCollection
+
+        Public Sub New(ByVal grid As DataGridView)
+            MyBase.New(grid)
+        End Sub
+
+        Public Overrides Sub Remove(ByVal row As DataGridViewRow)
+            CType(row.DataBoundItem, DataRowView).Delete()
+        End Sub
+    End Class
+
     Private Sub MyGrid_DragOver(ByVal sender As Object, ByVal e As DragEventArgs) Handles Me.DragOver
         If e.Data.GetDataPresent(GetType(DataGridViewRow)) Then e.Effect = DragDropEffects.Move
     End Sub
