@@ -17,9 +17,13 @@ Module Misc
     ''' </summary>
     Public Sub fileassoc()
         Dim classes = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\Classes")
-        classes.CreateSubKey("FLAMng.AccountFile\shell\open\command").SetValue("", """" & Application.ExecutablePath & """ -db=""%1""")
+        Using command = classes.CreateSubKey("FLAMng.AccountFile\shell\open\command")
+            command.SetValue("", """" & Application.ExecutablePath & """ -db=""%1""")
+        End Using
         For Each ext In {".accdb", ".adf"}
-            classes.CreateSubKey(ext).SetValue("", "FLAMng.AccountFile")
+            Using key = classes.CreateSubKey(ext)
+                key.SetValue("", "FLAMng.AccountFile")
+            End Using
         Next
         classes.Close()
     End Sub

@@ -123,7 +123,7 @@ Module Helpers
     Public Sub Answer(ByVal answer As Action(Of Form))
         Dim t As New Timer With {.Interval = 200}
         AddHandler t.Tick, Sub()
-                               Dim modal = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Modal)
+                               Dim modal = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal AndAlso f.Visible)
                                If modal Is Nothing Then Return
                                t.Stop()
                                Dim message = modal.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)

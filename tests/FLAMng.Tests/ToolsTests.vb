@@ -54,7 +54,7 @@ Public Class ToolsTests
         shc.TextBox4.Text = "/games/fl"
         Answer(Sub(f) f.AcceptButton.PerformClick())
         shc.Button2.PerformClick()
-        Dim lines = File.ReadAllLines("Alt.lnk")
+        Dim lines = File.ReadAllLines(shc.sfd.FileName)
         Assert.Equal(Application.ExecutablePath, lines(0))
         Assert.Equal("-flamacc=BBB-222 -d1280x1024 -w  -flapath=""/games/fl""", lines(1))
     End Sub
