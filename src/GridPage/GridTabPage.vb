@@ -100,7 +100,7 @@ Public Class GridTabPage
         AcctManager.TabControl1.SelectTab(Me)
     End Sub
 
-    Private Sub grid_ColumnSortModeChanged(sender As Object, e As DataGridViewColumnEventArgs) Handles _grid.ColumnSortModeChanged
+    Private Sub grid_Sorted(sender As Object, e As EventArgs) Handles _grid.Sorted
         ' The column index and order name are read back by the constructor when the next page is
         ' built.
         My.Settings.SortColumn = _grid.SortedColumn.Index
