@@ -278,6 +278,20 @@ Public Class DD_DataGridView
     Dim _rowIndexFromMouseDown As Integer
     Dim _lastLeftMouseDownArgs As MouseEventArgs
 
+    Protected Overrides Sub OnMouseDown(ByVal e As System.Windows.Forms.MouseEventArgs)
+        ' A left press on a row records that row and the box the pointer must leave to start a drag.
+        _rowIndexFromMouseDown = Me.HitTest(e.X, e.Y).RowIndex
+        If (e.Button And MouseButtons.Left) = MouseButtons.Left AndAlso _rowIndexFromMouseDown > -1 Then
+            _lastLeftMouseDownArgs = e
+            Dim dragSize As Size = SystemInformation.DragSize
+            _dragBoxFromMouseDown = New Rectangle(New Point(e.X - dragSize.Width \ 2, e.Y - dragSize.Height \ 2), dragSize)
+        Else
+            _lastLeftMouseDownArgs = Nothing
+            _dragBoxFromMouseDown = Rectangle.Empty
+        End If
+        MyBase.OnMouseDown(e)
+    End Sub
+
     Protected Overrides Sub OnMouseUp(ByVal e As System.Windows.Forms.MouseEventArgs)
         If _lastLeftMouseDownArgs IsNot Nothing AndAlso
                     ((e.Button And MouseButtons.Left) = MouseButtons.Left) AndAlso

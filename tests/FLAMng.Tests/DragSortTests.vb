@@ -1,22 +1,36 @@
 Public Class DragSortTests
 
+    ''' <summary>
+    ''' Drags with the real pointer (xdotool) through the points, in small steps as a hand moves, while
+    ''' the window answers.
+    ''' </summary>
+    Private Shared Sub Drag(ByVal ParamArray points As Point())
+        Dim steps = Enumerable.Range(1, points.Length - 1).SelectMany(
+            Function(i) Enumerable.Range(1, 4).Select(
+                Function(k) $"mousemove {points(i - 1).X + (points(i).X - points(i - 1).X) * k \ 4} {points(i - 1).Y + (points(i).Y - points(i - 1).Y) * k \ 4} sleep 0.1"))
+        Dim tool = Process.Start("xdotool", $"sleep 0.5 mousemove {points(0).X} {points(0).Y} mousedown 1 {String.Join(" ", steps)} sleep 0.3 mouseup 1")
+        Do Until tool.HasExited
+            Application.DoEvents()
+        Loop
+        Application.DoEvents()
+    End Sub
+
     <Fact>
     Public Sub DraggedRowsMoveToGroupUnderPointerButKeepOnesAlreadyThere()
         Dim main = OpenMainOn({"Pilot", "AAA-111", "11", ""}, {"Alt", "BBB-222", "22", ""})
         Dim tabs = main.TabControl1
         tabs.AddTabPage("Other")
         tabs.GetTable.AddAcct("Alt there", "BBB-222", "22")
-        tabs.SelectTab("Default")
-        Dim source = tabs.GetGrid
+        Dim target = tabs.GetGrid.PointToScreen(New Point(200, 200))
         Dim overTab = tabs.PointToScreen(tabs.GetTabRect(1).Location + New Size(5, 5))
-        For Each row In source.Rows.Cast(Of DataGridViewRow).ToArray()
-            Dim drag As New DragEventArgs(New DataObject(row), 0, overTab.X, overTab.Y, DragDropEffects.Move, DragDropEffects.None)
-            Raise(tabs, "OnDragOver", drag)
-            Assert.Equal("Other", tabs.GetTab.Text)
-            Raise(tabs.GetGrid, "OnDragDrop", drag)
+        For Each row In {1, 0}
             tabs.SelectTab("Default")
+            Dim source = tabs.GetGrid
+            Dim start = source.PointToScreen(source.GetRowDisplayRectangle(row, False).Location + New Size(60, 5))
+            Drag(start, start + New Size(0, 20), overTab, overTab + New Size(2, 0), target, target + New Size(2, 2))
         Next
-        Assert.Equal({"BBB-222"}, Keys(source))
+        tabs.SelectTab("Default")
+        Assert.Equal({"BBB-222"}, Keys(tabs.GetGrid))
         Assert.Equal({"BBB-222", "AAA-111"}, ReadGroup("Other.accdb").Select(Function(r) CStr(r(1))))
         Assert.Contains("Account already in group: Alt", LogWindow.GetSingleton.EventList.Text)
     End Sub
