@@ -38,6 +38,9 @@ Public Class ToolsTests
     <Fact>
     Public Sub ShortcutHoldsSelectedAccountAndArguments()
         Dim main = OpenMainOn({"Pilot", "AAA-111", "11", ""}, {"Alt", "BBB-222", "22", ""})
+        ' As closing the window and starting again do: FLPath stays "NotSet".
+        Settings.Save()
+        Settings.Reload()
         Dim grid = main.TabControl1.GetGrid
         grid.ClearSelection()
         main.CreateShortcutWithSelectedAccountToolStripMenuItem.PerformClick()
