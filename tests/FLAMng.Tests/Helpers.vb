@@ -52,15 +52,22 @@ Module Helpers
     End Function
 
     ''' <summary>
-    ''' Opens the main window with default settings on a new folder whose Default group holds the
-    ''' accounts, the first of them current.
+    ''' Opens the main window with default settings on a new folder (NewFolderOn).
     ''' </summary>
     Public Function OpenMainOn(ByVal ParamArray accounts As String()()) As AcctManager
         Settings.Reset()
-        NewFolder()
+        NewFolderOn(accounts)
+        Return OpenMain()
+    End Function
+
+    ''' <summary>
+    ''' Makes a new folder current whose Default group holds the accounts, the first of them current.
+    ''' </summary>
+    Public Function NewFolderOn(ByVal ParamArray accounts As String()()) As String
+        Dim dir = NewFolder()
         WriteGroup("Default.accdb", accounts)
         SetCurrent(accounts(0)(1), accounts(0)(2))
-        Return OpenMain()
+        Return dir
     End Function
 
     Public Function ReadGroup(ByVal file As String) As Data.AccountsDataTable

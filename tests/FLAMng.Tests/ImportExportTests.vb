@@ -62,9 +62,7 @@ Public Class ImportExportTests
 
     <Fact>
     Public Sub StartWithDbFileOpensItsAccountsAsNewGroup()
-        Dim app = NewFolder()
-        WriteGroup("Default.accdb", {"Pilot", "AAA-111", "11", ""})
-        SetCurrent("AAA-111", "11")
+        Dim app = NewFolderOn({"Pilot", "AAA-111", "11", ""})
         Directory.CreateDirectory("in")
         WriteGroup("in/Friends.accdb", {"Buddy", "DDD-444", "44", ""})
         Dim p = RunProgram(app, "-db=" & Path.Combine(app, "in", "Friends.accdb"))
@@ -74,9 +72,7 @@ Public Class ImportExportTests
 
     <Fact>
     Public Sub FirstStartRegistersAccountFileTypes()
-        Dim app = NewFolder()
-        WriteGroup("Default.accdb", {"Pilot", "AAA-111", "11", ""})
-        SetCurrent("AAA-111", "11")
+        Dim app = NewFolderOn({"Pilot", "AAA-111", "11", ""})
         Dim p = RunProgram(app, "")
         Dim classes = "Software\Classes\"
         WaitFor(Function() Microsoft.Win32.Registry.CurrentUser.OpenSubKey(classes & ".adf")?.GetValue("") IsNot Nothing)

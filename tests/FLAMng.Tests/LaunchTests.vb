@@ -35,9 +35,7 @@ Public Class LaunchTests
     <Fact>
     Public Sub ShortcutArgumentsStartGameWithAccountAndExit()
         Dim game = NewGame()
-        Dim app = NewFolder()
-        WriteGroup("Main.accdb", {"Pilot", "AAA-111", "11", ""}, {"Alt", "BBB-222", "22", ""})
-        SetCurrent("AAA-111", "11")
+        Dim app = NewFolderOn({"Pilot", "AAA-111", "11", ""}, {"Alt", "BBB-222", "22", ""})
         Dim p = RunProgram(app, "-flamacc=BBB-222 -w  -flapath=""" & game & """")
         Assert.True(p.WaitForExit(60000))
         Assert.Equal("-w | BBB-222 | 22", GameLog(game).Trim())
