@@ -41,4 +41,14 @@ Public Class LaunchTests
         Assert.Equal("-w | BBB-222 | 22", GameLog(game).Trim())
     End Sub
 
+    <Fact>
+    Public Sub UnknownAccountIsReportedAndLauncherExits()
+        Dim p = RunProgram(NewFolderOn({"Pilot", "AAA-111", "11", ""}), "-flamacc=ZZZ-999")
+        ' Return answers the message once it is shown.
+        WaitFor(Function()
+                    Process.Start("xdotool", "key Return").WaitForExit()
+                    Return p.WaitForExit(1000)
+                End Function)
+    End Sub
+
 End Class
