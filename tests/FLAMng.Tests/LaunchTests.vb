@@ -44,9 +44,9 @@ Public Class LaunchTests
     <Fact>
     Public Sub UnknownAccountIsReportedAndLauncherExits()
         Dim p = RunProgram(NewFolderOn({"Pilot", "AAA-111", "11", ""}), "-flamacc=ZZZ-999")
-        ' Return answers the message once it is shown.
+        ' Return, pressed over the message (titled as the program) once it is shown, answers it.
         WaitFor(Function()
-                    Process.Start("xdotool", "key Return").WaitForExit()
+                    Process.Start("xdotool", "search --onlyvisible --name ^FLAMng$ windowraise mousemove --window %1 20 20 key Return").WaitForExit()
                     Return p.WaitForExit(1000)
                 End Function)
     End Sub
