@@ -75,7 +75,12 @@ Public Class ImportExportTests
         Dim app = NewFolderOn({"Pilot", "AAA-111", "11", ""})
         Dim p = RunProgram(app, "")
         Dim classes = "Software\Classes\"
-        WaitFor(Function() Microsoft.Win32.Registry.CurrentUser.OpenSubKey(classes & ".adf")?.GetValue("") IsNot Nothing)
+        ' Each look closes the key: Mono keeps an open key's values as they were when it was first opened.
+        WaitFor(Function()
+                    Using adf = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(classes & ".adf")
+                        Return adf?.GetValue("") IsNot Nothing
+                    End Using
+                End Function)
         p.Kill()
         Assert.Equal("FLAMng.AccountFile", Microsoft.Win32.Registry.CurrentUser.OpenSubKey(classes & ".accdb").GetValue(""))
         Assert.Equal("""" & Path.Combine(app, "FLAMng.exe") & """ -db=""%1""",
