@@ -177,15 +177,21 @@ Public Class GridTabPage
     End Sub
     Private Sub MoveItem(sender As Object, e As EventArgs)
         For Each obj In _grid.SelectedRows
-            ' AddAcct returning True means the target group already has the account. That row
-            ' stays here and is logged. Otherwise it leaves this grid.
-            If AcctManager.TabControl1.GetTabByName(CType(sender, ToolStripMenuItem).Text).GetTable.AddAcct(obj.Cells(0).Value, obj.Cells(1).Value, obj.Cells(2).Value, obj.Cells(3).Value) Then
-                LogWindow.GetSingleton.AddEvent("Account already in group: " + obj.cells(0).Value)
-            Else
-                obj.DataGridView.Rows.Remove(obj)
-            End If
-
+            MoveRow(obj, AcctManager.TabControl1.GetTabByName(CType(sender, ToolStripMenuItem).Text).GetTable)
         Next
+    End Sub
+
+    ''' <summary>
+    ''' Moves a row to another group's table, as Move to... and a drop on that group's grid do.
+    ''' </summary>
+    Friend Shared Sub MoveRow(obj As DataGridViewRow, table As AccTable)
+        ' AddAcct returning True means the target group already has the account. That row
+        ' stays here and is logged. Otherwise it leaves this grid.
+        If table.AddAcct(obj.Cells(0).Value, obj.Cells(1).Value, obj.Cells(2).Value, obj.Cells(3).Value) Then
+            LogWindow.GetSingleton.AddEvent("Account already in group: " + obj.cells(0).Value)
+        Else
+            obj.DataGridView.Rows.Remove(obj)
+        End If
     End Sub
 
     Private Sub ApplyToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ApplyToolStripMenuItem.Click

@@ -65,11 +65,7 @@ Public Class MyGrid
     Private Sub MyGrid_DragDrop(ByVal sender As Object, ByVal e As DragEventArgs) Handles Me.DragDrop
         Dim row As DataGridViewRow = e.Data.GetData(GetType(DataGridViewRow))
         If row.DataGridView Is Me Then Return
-        If _table.AddAcct(row.Cells(0).Value, row.Cells(1).Value, row.Cells(2).Value, row.Cells(3).Value) Then
-            LogWindow.GetSingleton.AddEvent("Account already in group: " + row.Cells(0).Value)
-        Else
-            row.DataGridView.Rows.Remove(row)
-        End If
+        GridTabPage.MoveRow(row, _table)
     End Sub
 
 End Class
