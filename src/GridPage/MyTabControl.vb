@@ -34,8 +34,8 @@ Public Class MyTabControl
     End Sub
 
     Public Sub RenameTabPage(ByVal name As String)
-        ' An empty name is a cancelled InputBox.
-        If name = "" Then Return
+        ' An empty name is a cancelled InputBox. A group's existing name is refused, as in AddTabPage.
+        If name = "" OrElse TabPages.ContainsKey(name) Then Return
         GetTab.Rename(name)
     End Sub
 
