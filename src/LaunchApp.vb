@@ -51,7 +51,7 @@ Module LaunchApp
                 Exit Sub
             End If
             Dim globalKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\\Microsoft\\Microsoft Games\\Freelancer\\1.0", True)
-            globalKey.SetValue("MPAccountName", acc)
+            globalKey.SetValue("MPAccountName", data(1))
             ' The signature is the third column of the matched row.
             globalKey.SetValue("MPAccountNameSig", data(2))
             globalKey.Close()

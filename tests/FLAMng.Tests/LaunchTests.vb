@@ -36,7 +36,7 @@ Public Class LaunchTests
     Public Sub ShortcutArgumentsStartGameWithAccountAndExit()
         Dim game = NewGame()
         Dim app = NewFolderOn({"Pilot", "AAA-111", "11", ""}, {"Alt", "BBB-222", "22", ""})
-        Dim p = RunProgram(app, "-flamacc=BBB-222 -w  -flapath=""" & game & """")
+        Dim p = RunProgram(app, "-flamacc=BB-2 -w  -flapath=""" & game & """")
         Assert.True(p.WaitForExit(60000))
         Assert.Equal("-w | BBB-222 | 22", GameLog(game).Trim())
     End Sub
