@@ -50,7 +50,7 @@ Module LaunchApp
                 MsgBox("Account not found!")
                 Exit Sub
             End If
-            Dim globalKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\\Microsoft\\Microsoft Games\\Freelancer\\1.0", True)
+            Dim globalKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\\Microsoft\\Microsoft Games\\Freelancer\\1.0")
             globalKey.SetValue("MPAccountName", data(1))
             ' The signature is the third column of the matched row.
             globalKey.SetValue("MPAccountNameSig", data(2))

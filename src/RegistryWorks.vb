@@ -4,12 +4,13 @@
 Module RegistryWorks
 
     ''' <summary>
-    ''' Returns {MPAccountName, MPAccountNameSig} of the current account.
+    ''' Returns {MPAccountName, MPAccountNameSig} of the current account, both Nothing before the
+    ''' game's first run has made its key.
     ''' </summary>
     Public Function GetCurrAcct() As String()
         Dim key = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Microsoft\Microsoft Games\Freelancer\1.0")
-        Dim acct = New String() {key.GetValue("MPAccountName"), key.GetValue("MPAccountNameSig")}
-        key.Close()
+        Dim acct = New String() {key?.GetValue("MPAccountName"), key?.GetValue("MPAccountNameSig")}
+        key?.Close()
         Return acct
     End Function
 

@@ -85,8 +85,9 @@ Public NotInheritable Class AcctManager
     End Function
 
     Public Sub ApplyKey(ByVal id As String, ByVal sig As String)
-        ' The key is opened writable so that both values can be set.
-        Dim appkey As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\\Microsoft\\Microsoft Games\\Freelancer\\1.0", True)
+        ' The key is opened writable, and made where the game has not made it yet, so that both
+        ' values can be set.
+        Dim appkey As RegistryKey = Registry.CurrentUser.CreateSubKey("Software\\Microsoft\\Microsoft Games\\Freelancer\\1.0")
         appkey.SetValue("MPAccountName", id)
         appkey.SetValue("MPAccountNameSig", sig)
         appkey.Close()
@@ -96,6 +97,8 @@ Public NotInheritable Class AcctManager
 
     Private Sub CheckCurrAcct()
         Dim KeyID As String() = RegistryWorks.GetCurrAcct()
+        ' Before the game's first run there is no current account to select or add.
+        If IsNothing(KeyID(0)) Then Exit Sub
         ' Element 3 of a hit names the tab holding the account.
         Dim SearchResult As String() = TabControl1.SearchAcc(KeyID(0))
         If IsNothing(SearchResult) Then

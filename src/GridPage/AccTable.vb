@@ -77,7 +77,7 @@ Public NotInheritable Class AccTable
 
 	Public Function GetAccName() As String
 		Dim key = Registry.CurrentUser.OpenSubKey("Software\Microsoft\Microsoft Games\Freelancer\1.0")
-		Dim ver As String = key.GetValue("MPAccountName")
+		Dim ver As String = key?.GetValue("MPAccountName")
 		Dim deletedrows = Me._acctList.Select("AccountKey LIKE '%" & ver & "%'")
 		If deletedrows.Length = 0 Then Return "Unknown"
 		Return deletedrows(0)(0)

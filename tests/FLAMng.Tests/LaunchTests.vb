@@ -36,6 +36,8 @@ Public Class LaunchTests
     Public Sub ShortcutArgumentsStartGameWithAccountAndExit()
         Dim game = NewGame()
         Dim app = NewFolderOn({"Pilot", "AAA-111", "11", ""}, {"Alt", "BBB-222", "22", ""})
+        ' Before the game's first run its key does not exist.
+        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree(GameKey)
         Dim p = RunProgram(app, "-flamacc=BB-2 -w  -flapath=""" & game & """")
         Assert.True(p.WaitForExit(60000))
         Assert.Equal("-w | BBB-222 | 22", GameLog(game).Trim())

@@ -56,7 +56,11 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub DoubleClickAppliesAccountAndScanSelectsIt()
-        Dim main = OpenTwoAccounts()
+        Settings.Reset()
+        NewFolderOn({"Pilot", "AAA-111", "11", ""}, {"Alt", "BBB-222", "22", "note"})
+        ' Before the game's first run its key does not exist: the window opens with no current account.
+        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree(GameKey)
+        Dim main = OpenMain()
         Dim grid = main.TabControl1.GetGrid
         grid.CurrentCell = grid.Rows(1).Cells(0)
         Raise(grid, "OnDoubleClick", EventArgs.Empty)
