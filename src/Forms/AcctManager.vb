@@ -20,7 +20,7 @@ Public NotInheritable Class AcctManager
         End If
         CheckFlPath()
         CheckCurrAcct()
-        If My.Settings.FLPath <> "NotSet" Then LaunchFreelancerToolStripMenuItem.Enabled = True
+        If CheckFlPath() Then LaunchFreelancerToolStripMenuItem.Enabled = True
     End Sub
 
     Private Sub AcctManager_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) _

@@ -18,6 +18,7 @@ Public Class LaunchTests
         main.SelectToolStripMenuItem.PerformClick()
         Assert.Equal("Can't find Freelancer executable file!", Shown)
         Assert.False(main.LaunchFreelancerToolStripMenuItem.Enabled)
+        Assert.False(OpenMain().LaunchFreelancerToolStripMenuItem.Enabled)
     End Sub
 
     <Fact>
