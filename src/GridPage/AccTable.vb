@@ -36,9 +36,8 @@ Public NotInheritable Class AccTable
 	End Sub
 
 	Public Sub Sort(ByVal str As String)
-		' CopyToDataTable throws when the table has no rows, so sorting an empty list fails. Clear
-		' also fires TableCleared, which writes the emptied file before the rows are copied back.
-		Dim sortedtable As DataTable = Me._acctList.Select("", str).CopyToDataTable
+		' Clear fires TableCleared, which writes the emptied file before the rows are copied back.
+		Dim sortedtable As DataTable = New DataView(Me._acctList, "", str, DataViewRowState.CurrentRows).ToTable
 		Me._acctList.Clear()
 		For Each row In sortedtable.Rows
 			Me._acctList.ImportRow(row)

@@ -136,6 +136,17 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
+    Public Sub SortRewritesGroupInOrderAndTakesEmptyGroup()
+        NewFolder()
+        Dim table As New AccTable("Main")
+        table.Sort("AccountName")
+        table.AddAcct("Zed", "BBB-222", "22")
+        table.AddAcct("Abe", "AAA-111", "11")
+        table.Sort("AccountName")
+        Assert.Equal({"AAA-111", "BBB-222"}, ReadGroup("Main.accdb").Select(Function(r) CStr(r(1))))
+    End Sub
+
+    <Fact>
     Public Sub AddAcctRefusesKeyContainedInStoredKey()
         NewFolder()
         WriteGroup("Main.accdb", {"Trader", "BBB-222", "22", ""})
