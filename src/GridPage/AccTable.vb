@@ -84,7 +84,8 @@ Public NotInheritable Class AccTable
 
 	Public Sub ImportFile(ByVal path As String)
 		Dim reader As StreamReader = File.OpenText(path)
-		Dim onerow As String = reader.ReadLine
+		' An empty file has no first line, so it reads as "" and is refused as broken.
+		Dim onerow As String = If(reader.ReadLine, "")
 
 		' Only the first line picks the format: an "DB Version: 101" header means ADF, and an
 		' exact XML declaration means ACCDB.
