@@ -50,8 +50,8 @@ Public NotInheritable Class AccTable
 	Public Function AddAcct(ByVal name As String, ByVal id As String, ByVal sig As String, Optional ByVal comment As String = "Created by FLDSW ID Generator") As Boolean
 		' The match is a substring match, so an id contained in any stored key counts as present.
 		' Returns True when nothing was added and False when the row was added.
-		Dim deletedrows = Me._acctList.Select("AccountKey LIKE '%" & id & "%'")
-		If deletedrows.Length = 0 Then
+		Dim queryrows = Me._acctList.Select("AccountKey LIKE '%" & id & "%'")
+		If queryrows.Length = 0 Then
 			Me._acctList.AddAccountsRow(name, id, sig, comment)
 			Return False
 		End If
@@ -77,9 +77,9 @@ Public NotInheritable Class AccTable
 	Public Function GetAccName() As String
 		Dim key = Registry.CurrentUser.OpenSubKey("Software\Microsoft\Microsoft Games\Freelancer\1.0")
 		Dim ver As String = key?.GetValue("MPAccountName")
-		Dim deletedrows = Me._acctList.Select("AccountKey LIKE '%" & ver & "%'")
-		If deletedrows.Length = 0 Then Return "Unknown"
-		Return deletedrows(0)(0)
+		Dim queryrows = Me._acctList.Select("AccountKey LIKE '%" & ver & "%'")
+		If queryrows.Length = 0 Then Return "Unknown"
+		Return queryrows(0)(0)
 	End Function
 
 	Public Sub ImportFile(ByVal path As String)
@@ -104,35 +104,35 @@ Public NotInheritable Class AccTable
 	End Sub
 
 	Public Sub FLAMImport(ByVal path As String)
-		Dim reader() As String = File.ReadAllLines(path)
+		Dim lines() As String = File.ReadAllLines(path)
 		Dim line As String
 
-		If reader(0).Contains("DB Version:") Then
+		If lines(0).Contains("DB Version:") Then
 			Dim numln As Byte = 0
 			Dim arr(200) As String
-			Dim idk As Data.AccountsRow
-			Dim name As String = ""
+			Dim newrow As Data.AccountsRow
+			Dim comment As String = ""
 			' Lines up to "</COMENTARIO>" make one record: name, key, signature, then comment
 			' lines. "A","K","S","<COMENTARIO>","c1","c2","</COMENTARIO>" gives comment "c1" &
 			' vbCrLf & "c2".
-			For Each line In reader.Skip(1)
+			For Each line In lines.Skip(1)
 				If Not line.Contains("COMENTARIO>") Then
 					arr(numln) = line
 					numln += 1
 				End If
 				If line = "</COMENTARIO>" Then
 					'reconstruct string
-					name = arr(3)
-					name = arr.Skip(4).Where(Function(arrl) Not IsNothing(arrl)).Aggregate(name, Function(current, arrl) current & vbCrLf & arrl)
-					idk = _acctList.NewRow
-					idk(0) = arr(0)
-					idk(1) = arr(1)
-					idk(2) = arr(2)
-					idk(3) = name
-					Me.ImportRow(idk, 0)
+					comment = arr(3)
+					comment = arr.Skip(4).Where(Function(arrl) Not IsNothing(arrl)).Aggregate(comment, Function(current, arrl) current & vbCrLf & arrl)
+					newrow = _acctList.NewRow
+					newrow(0) = arr(0)
+					newrow(1) = arr(1)
+					newrow(2) = arr(2)
+					newrow(3) = comment
+					Me.ImportRow(newrow, 0)
 					Array.Clear(arr, 0, arr.Length - 1)
 					numln = 0
-					name = ""
+					comment = ""
 				End If
 			Next
 		Else
@@ -141,27 +141,27 @@ Public NotInheritable Class AccTable
 	End Sub
 
 	Public Sub ACCDBImport(ByVal path As String)
-		Dim acccdbpath As New Data.AccountsDataTable
+		Dim imported As New Data.AccountsDataTable
 		Try
-			acccdbpath.ReadXml(path)
+			imported.ReadXml(path)
 		Catch ex As Exception
 			LogWindow.GetSingleton.AddEvent("Wrong or broken ACCDB format!")
 		End Try
-		If acccdbpath.Rows.Count > 0 Then
-			For Each row In acccdbpath.Rows
+		If imported.Rows.Count > 0 Then
+			For Each row In imported.Rows
 				Me.ImportRow(row, 1)
 			Next
 		Else
 			LogWindow.GetSingleton.AddEvent("ACCDB is empty!")
 		End If
-		acccdbpath.Clear()
-		acccdbpath.Dispose()
+		imported.Clear()
+		imported.Dispose()
 	End Sub
 
 	Private Sub ImportRow(ByVal row As Data.AccountsRow, Optional ByVal type As Byte = 0)
 		' Duplicates are judged by the key column (index 1) alone and are logged, not imported.
-		Dim deletedrows = Me._acctList.Select("AccountKey LIKE '%" & row(1) & "%'")
-		If deletedrows.Length = 0 Then
+		Dim queryrows = Me._acctList.Select("AccountKey LIKE '%" & row(1) & "%'")
+		If queryrows.Length = 0 Then
 			' Type 0 is for a detached row from NewRow. Type 1 copies a row that belongs to
 			' another table, because such a row cannot be added directly.
 			If type = 0 Then
@@ -170,7 +170,7 @@ Public NotInheritable Class AccTable
 				Me._acctList.ImportRow(row)
 			End If
 		Else
-			LogWindow.GetSingleton.AddEvent("Account already in list: " + row(0) + " , Local name is " + deletedrows(0)(0))
+			LogWindow.GetSingleton.AddEvent("Account already in list: " + row(0) + " , Local name is " + queryrows(0)(0))
 		End If
 	End Sub
 
