@@ -264,15 +264,7 @@ Public Class DD_DataGridView
         Me.AllowMultiRowDrag = False
     End Sub
 
-    Private _AllowMultiRowDrag As Boolean
     Public Property AllowMultiRowDrag As Boolean
-        Get
-            Return _AllowMultiRowDrag
-        End Get
-        Set(value As Boolean)
-            _AllowMultiRowDrag = value
-        End Set
-    End Property
 
     Dim _dragBoxFromMouseDown As Rectangle
     Dim _rowIndexFromMouseDown As Integer
@@ -315,7 +307,7 @@ Public Class DD_DataGridView
                 ' Only the first selected row is passed as drag data.
                 Me.DoDragDrop(Me.SelectedRows(0), DragDropEffects.Move)
             Else
-                Dim dropeffect As DragDropEffects = Me.DoDragDrop(firstObject, DragDropEffects.Move)
+                Me.DoDragDrop(firstObject, DragDropEffects.Move)
             End If
         End If
         MyBase.OnMouseMove(e)
