@@ -72,7 +72,6 @@ Public Class GridTabPage
         Controls.Add(_grid)
 
         Dim dirsort As System.ComponentModel.ListSortDirection
-        dirsort = Nothing
         ' An empty ListSortDir means no sort was saved, so the grid keeps its own order. A value
         ' TryParse cannot read leaves dirsort at Ascending.
         System.Enum.TryParse(My.Settings.ListSortDir, dirsort)
@@ -106,14 +105,14 @@ Public Class GridTabPage
         My.Settings.SortColumn = _grid.SortedColumn.Index
         My.Settings.ListSortDir = _grid.SortOrder.ToString
     End Sub
-    Private Sub DataGridView1_DoubleClick(sender As Object, e As EventArgs) Handles _grid.DoubleClick
+    Private Sub grid_DoubleClick(sender As Object, e As EventArgs) Handles _grid.DoubleClick
         If Not IsNothing(_grid.CurrentRow) Then
             ' Columns 1 and 2 are passed as their displayed text.
             AcctManager.ApplyKey(_grid.CurrentRow.Cells(1).FormattedValue, _grid.CurrentRow.Cells(2).FormattedValue)
         End If
     End Sub
 
-    Private Sub DataGridView1_CellMouseDown(sender As Object, e As DataGridViewCellMouseEventArgs) Handles _grid.CellMouseDown
+    Private Sub grid_CellMouseDown(sender As Object, e As DataGridViewCellMouseEventArgs) Handles _grid.CellMouseDown
         ' A right-click selects the row under the pointer, so the context menu acts on that row.
         ' Header clicks have a RowIndex of -1 and are skipped.
         If e.Button = Windows.Forms.MouseButtons.Right And e.RowIndex > -1 Then
@@ -123,7 +122,7 @@ Public Class GridTabPage
         End If
     End Sub
 
-    Private Sub DataGridView1_RowEnter(sender As Object, e As DataGridViewCellEventArgs) Handles _grid.RowEnter
+    Private Sub grid_RowEnter(sender As Object, e As DataGridViewCellEventArgs) Handles _grid.RowEnter
         If e.RowIndex > -1 And Not IsNothing(_grid.Rows(e.RowIndex)) Then
             ' Column 3 holds the comment shown for the entered row.
             AcctManager.CommentBox.Text = _grid.Rows(e.RowIndex).Cells(3).Value
@@ -139,11 +138,11 @@ Public Class GridTabPage
 
     Private Sub AskForDelete()
         If My.Settings.WarnOnDelete Then
-            Dim helpme = MessageBox.Show("Are you sure you want to delete ID permanently?", "Are you sure?", MessageBoxButtons.YesNo)
+            Dim answer = MessageBox.Show("Are you sure you want to delete ID permanently?", "Are you sure?", MessageBoxButtons.YesNo)
             ' Only an explicit Yes deletes.
-            If helpme = DialogResult.No Then
+            If answer = DialogResult.No Then
                 Exit Sub
-            ElseIf helpme = DialogResult.Yes Then
+            ElseIf answer = DialogResult.Yes Then
                 Deleteselected()
             End If
         Else
