@@ -26,35 +26,35 @@ Public NotInheritable Class AppContext
             args(0) = ""
             Dim acc As String = ""
             Dim path As String = ""
-            Dim GAO As String = ""
+            Dim gameArgs As String = ""
             For Each x In args
                 If x.Contains("=") Then
                     ' Only the text between the first and second "=" is used, so "-flamacc=a=b"
                     ' gives an account of "a".
-                    Dim line = x.Split(CChar("="))
-                    Select Case line(0)
+                    Dim parts = x.Split("="c)
+                    Select Case parts(0)
                         Case "-db"
                             ' An import ends here: later arguments are ignored and the game is not
                             ' started.
                             My.Forms.AcctManager.Show()
-                            My.Forms.AcctManager.ImportFile(line(1))
+                            My.Forms.AcctManager.ImportFile(parts(1))
                             Exit Sub
                         Case "-flamacc"
-                            acc = line(1)
+                            acc = parts(1)
                         Case "-flapath"
-                            path = line(1)
+                            path = parts(1)
                         Case Else
                             ' Unrecognised options and bare arguments go to the game unchanged,
                             ' each followed by a space.
-                            GAO += x
-                            GAO += " "
+                            gameArgs += x
+                            gameArgs += " "
                     End Select
                 Else
-                    GAO += x
-                    GAO += " "
+                    gameArgs += x
+                    gameArgs += " "
                 End If
             Next
-            LaunchApp.LaunchFl(acc, path, GAO)
+            LaunchApp.LaunchFl(acc, path, gameArgs)
             ' LaunchFl returns only when the account was not found: no window is open, so end here.
             Environment.Exit(0)
         End If
