@@ -48,7 +48,7 @@ Public NotInheritable Class AcctManager
         TabControl1.GetTable.ImportFile(OpenFileDialog1.FileName)
     End Sub
 
-    Private Sub ExportAllDlg_FileOk(ByVal sender As Object, ByVal e As CancelEventArgs) Handles ExportAllDialog.FileOk
+    Private Sub ExportAllDialog_FileOk(ByVal sender As Object, ByVal e As CancelEventArgs) Handles ExportAllDialog.FileOk
         TabControl1.GetTable.ExportAll(ExportAllDialog.FileName)
     End Sub
 
