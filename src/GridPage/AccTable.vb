@@ -76,8 +76,8 @@ Public NotInheritable Class AccTable
 
 	Public Function GetAccName() As String
 		Dim key = Registry.CurrentUser.OpenSubKey("Software\Microsoft\Microsoft Games\Freelancer\1.0")
-		Dim ver As String = key?.GetValue("MPAccountName")
-		Dim queryrows = Me._acctList.Select("AccountKey LIKE '%" & ver & "%'")
+		Dim currid As String = key?.GetValue("MPAccountName")
+		Dim queryrows = Me._acctList.Select("AccountKey LIKE '%" & currid & "%'")
 		If queryrows.Length = 0 Then Return "Unknown"
 		Return queryrows(0)(0)
 	End Function
