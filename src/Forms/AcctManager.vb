@@ -20,7 +20,6 @@ Public NotInheritable Class AcctManager
         End If
         CheckFlPath()
         CheckCurrAcct()
-        If CheckFlPath() Then LaunchFreelancerToolStripMenuItem.Enabled = True
     End Sub
 
     Private Sub AcctManager_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) _
